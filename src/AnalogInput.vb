@@ -98,6 +98,24 @@ Public Class AnalogInput
         MyBase.New(Order)
     End Sub
 
+    ''' <summary>
+    ''' Takes the settings of SouceAi into this channel: the type first, since its setter resets the
+    ''' defaults, then the rest.
+    ''' </summary>
+    Public Sub CloneDataAi(ByVal SouceAi As clsAiData)
+        Type(enmTypeMode.Direct) = SouceAi.Type(enmTypeMode.Direct)
+        Name = SouceAi.Name
+        Unit = SouceAi.Unit
+        Point = SouceAi.Point
+        m_MaxIn = SouceAi.MaxIn
+        m_MinIn = SouceAi.MinIn
+        MaxScal = SouceAi.MaxScal
+        MinScal = SouceAi.MinScal
+        Span = SouceAi.Span
+        Zero = SouceAi.Zero
+        Bias = SouceAi.Bias
+    End Sub
+
     'AnalogInput - MaxIn
     Public Overrides Property MaxIn As Single
         Get
@@ -357,7 +375,7 @@ Public Class AnalogInput
         Else
             m_Rterminator = 0
         End If
-        m_Unit = CType(clsAiData.SelectAiCmb(m_Type).unit, enmOperUnit)
+        m_Unit = clsAiData.SelectAiCmb(m_Type).unit
         ' Point, MaxScal and MinScal go through their properties so linked outputs follow. MaxIn
         ' and MinIn are set on the fields, and calibration is cleared at the end instead.
         Point = clsAiData.SelectAiCmb(m_Type).point

@@ -366,6 +366,24 @@ Public Class AnalogOutput
         BurnOut(enmBurnType.Percent) = 0
         UpdateRangeNudMaxInMinIn()
     End Sub
+    ''' <summary>
+    ''' Takes the settings of SouceAo into this channel: the type first, since its setter resets the
+    ''' defaults, then the rest.
+    ''' </summary>
+    Public Sub CloneDataAo(ByVal SouceAo As clsAoData)
+        Type(enmTypeMode.Direct) = SouceAo.Type(enmTypeMode.Direct)
+        Name = SouceAo.Name
+        Unit = SouceAo.Unit
+        Point = SouceAo.Point
+        MaxIn = SouceAo.MaxIn
+        MinIn = SouceAo.MinIn
+        MaxOut = SouceAo.MaxOut
+        MinOut = SouceAo.MinOut
+        BurnOut(enmBurnType.Percent) = SouceAo.BurnOut(enmBurnType.Percent)
+        Span = SouceAo.Span
+        Zero = SouceAo.Zero
+        Bias = SouceAo.Bias
+    End Sub
     Public Function AddressWrSpan() As String
         ' Span, Zero and Bias sit at offsets 56, 60 and 64 of the settings block, e.g. &H400 + 56
         ' = &H438.

@@ -26,6 +26,9 @@ Public Class clsAoData
         Display = 0
         Direct = 1
         Module_ = 2
+        Ouput = Direct      ' form kept in a file
+        Device = Module_    ' form written to the module
+        OFF = 0             ' Display form of "Not Use"
     End Enum
     Public Enum enmAoType As Byte
         NotUse = 0
@@ -87,7 +90,7 @@ Public Class clsAoData
     ''' Field initializers run at the start of each constructor, so this title is fixed once per
     ''' instance. Me.ToString gives the type name unless it is overridden.
     ''' </summary>
-    Dim strErrTitle As String = "Error!  Obj " & Me.ToString & " - " & frmMain.ProgramName
+    Protected strErrTitle As String = "Error!  Obj " & Me.ToString & " - " & frmMain.ProgramName
     Public Property Zero() As Single                        ' Zero Output Calibration 
         Get
             Zero = m_Zero
@@ -257,6 +260,19 @@ Public Class clsAoData
                 MessageBox.Show("Error! Property Ao.Type : Set Mode Parameter Incorrect.", strErrTitle, MessageBoxButtons.OK)
                 Exit Property
             End If
+        End Set
+    End Property
+    '************************************************************************************************************************************************
+    '   Module Name             :   TypeMode
+    '   Variable Data Type      :   Byte(Integer)
+    '   Function Description    :   Display form of Type, the index of the Ao type combo box
+    '************************************************************************************************************************************************
+    Public Property TypeMode() As Byte
+        Get
+            TypeMode = Type(enmTypeMode.Display)
+        End Get
+        Set(ByVal Value As Byte)
+            Type(enmTypeMode.Display) = Value
         End Set
     End Property
 

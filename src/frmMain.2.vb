@@ -55,7 +55,7 @@ Partial Public Class frmMain
         Return System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location)
     End Function
     Private port As New PortConfig
-    Private data As New DataConfig
+    Friend data As New DataConfig
     Private InitialFileName As String = "Initial.xml"
     Private InitialFileHelp As String = "SC22 Utility.pdf"
     Private PathInitialFile As String = ""

@@ -234,7 +234,7 @@ Partial Public Class frmMain
                         AddXmlNode(objXmlFile, "Order", .Order)
                         ' The file stores the type in the Ouput form and the burn-out as Percent.
                         ' SetModAll sends the Device form and Single_ to the module instead.
-                        AddXmlNode(objXmlFile, "Type", .Typ(clsAiData.enmTypeMode.Ouput))
+                        AddXmlNode(objXmlFile, "Type", .Type(clsAiData.enmTypeMode.Ouput))
                         AddXmlNode(objXmlFile, "Name", .Name)
                         AddXmlNode(objXmlFile, "Unit", .Unit)
                         AddXmlNode(objXmlFile, "Point", .[Point])
@@ -253,7 +253,7 @@ Partial Public Class frmMain
                         objXmlFile.WriteStartElement("Ao")
                         objXmlFile.WriteAttributeString(Nothing, "BaseName", Nothing, "Ao1")
                         AddXmlNode(objXmlFile, "Order", .Order)
-                        AddXmlNode(objXmlFile, "Type", .Typ(clsAoData.enmTypeMode.Ouput))
+                        AddXmlNode(objXmlFile, "Type", .Type(clsAoData.enmTypeMode.Ouput))
                         AddXmlNode(objXmlFile, "Name", .Name)
                         AddXmlNode(objXmlFile, "Unit", .Unit)
                         AddXmlNode(objXmlFile, "Point", .[Point])
@@ -269,7 +269,7 @@ Partial Public Class frmMain
                         objXmlFile.WriteStartElement("Ao")
                         objXmlFile.WriteAttributeString(Nothing, "BaseName", Nothing, "Ao2")
                         AddXmlNode(objXmlFile, "Order", .Order)
-                        AddXmlNode(objXmlFile, "Type", .Typ(clsAoData.enmTypeMode.Ouput))
+                        AddXmlNode(objXmlFile, "Type", .Type(clsAoData.enmTypeMode.Ouput))
                         AddXmlNode(objXmlFile, "Name", .Name)
                         AddXmlNode(objXmlFile, "Unit", .Unit)
                         AddXmlNode(objXmlFile, "Point", .[Point])
@@ -398,6 +398,99 @@ Partial Public Class frmMain
     End Function
 
     ''' <summary>
+    ''' File -> Open, the reverse of SaveFile. Every value is parsed before any reaches data, so a
+    ''' cancel, a file of another model or kind, or a broken file returns False and leaves data as
+    ''' it was.
+    ''' </summary>
+    Public Function OpenFile() As Boolean
+        Try
+            FileOpenDialog.Filter = "SC22 ( *.xml )|*.xml"
+            If FileOpenDialog.ShowDialog() <> Windows.Forms.DialogResult.OK Then
+                ShowTssl("Cancel by user.")
+                Return False
+            End If
+
+            Dim loadData As XmlDocument = LoadFileXML(FileOpenDialog.FileName)
+            If loadData Is Nothing Then Return False
+            If Not IsAvaliableTag(loadData, "ZALDEDOR") Then
+                ShowTssl("This file isn't Zaldedor File.")
+                Return False
+            End If
+            If Not DataConfig.Model = ReadTag(loadData, "ZALDEDOR", "Common", "Model") Then
+                ShowTssl("This file isn't compatible with " & DataConfig.Model & ".")
+                Return False
+            End If
+            If Not ReadTag(loadData, "ZALDEDOR", "Common", "FileType") = "ProgramConfig" Then
+                ShowTssl("This file isn't ProgramConfig.")
+                Return False
+            End If
+
+            Dim loadPort As New PortConfig
+            Dim arrKeyName() As String = {"SystemConfig", "PortCFG", "StationNo"}
+            With loadPort
+                .StationNo = Byte.Parse(ReadTag(loadData, arrKeyName))
+                .BaudRate = CType(Integer.Parse(ReadTag(loadData, EditArr(arrKeyName, 2, "BaudRate"))), PortConfig.enmBaudRate)
+                .DataBit = CType(Integer.Parse(ReadTag(loadData, EditArr(arrKeyName, 2, "DataBit"))), PortConfig.enmDataLength)
+                .Parity = CType(Integer.Parse(ReadTag(loadData, EditArr(arrKeyName, 2, "Parity"))), PortConfig.enmParity)
+                .StopBit = CType(Integer.Parse(ReadTag(loadData, EditArr(arrKeyName, 2, "StopBit"))), PortConfig.enmStopBit)
+                .Protocol = CType(Integer.Parse(ReadTag(loadData, EditArr(arrKeyName, 2, "Protocol"))), PortConfig.enmProtocol)
+            End With
+
+            ' Ai1, Ao1 and Ao2 share element names and are told apart by their BaseName attribute.
+            Dim nodCh() As XmlNode = {loadData.SelectSingleNode("//Ais/Ai[@BaseName='Ai1']"), _
+                loadData.SelectSingleNode("//Aos/Ao[@BaseName='Ao1']"), loadData.SelectSingleNode("//Aos/Ao[@BaseName='Ao2']")}
+            Dim arrTag()() As String = {New String() {"Type", "Point", "MaxIn", "MinIn", "MaxScale", "MinScale"}, _
+                                        New String() {"Type", "Point", "MaxIn", "MinIn", "MaxOut", "MinOut", "BurnOut"}}
+            Dim sngVal(2, 6) As Single, strName(2), strUnit(2) As String
+            For i As Integer = 0 To 2
+                For j As Integer = 0 To arrTag(Math.Min(i, 1)).Length - 1
+                    sngVal(i, j) = Single.Parse(nodCh(i)(arrTag(Math.Min(i, 1))(j)).InnerText)
+                Next
+                strName(i) = nodCh(i)("Name").InnerText
+                strUnit(i) = nodCh(i)("Unit").InnerText
+            Next
+
+            With data.PortConfig
+                .StationNo = loadPort.StationNo
+                .BaudRate = loadPort.BaudRate
+                .DataBit = loadPort.DataBit
+                .Parity = loadPort.Parity
+                .StopBit = loadPort.StopBit
+                .Protocol = loadPort.Protocol
+            End With
+            ' The type first, since its setter resets the channel's defaults.
+            With data.Ai
+                .Type(clsAiData.enmTypeMode.Ouput) = sngVal(0, 0)
+                .Name = strName(0)
+                .Unit = strUnit(0)
+                .Point = sngVal(0, 1)
+                .MaxIn = sngVal(0, 2)
+                .MinIn = sngVal(0, 3)
+                .MaxScal = sngVal(0, 4)
+                .MinScal = sngVal(0, 5)
+            End With
+            For i As Integer = 1 To 2
+                With data.Aos(i)
+                    .Type(clsAoData.enmTypeMode.Ouput) = sngVal(i, 0)
+                    .Name = strName(i)
+                    .Unit = strUnit(i)
+                    .Point = sngVal(i, 1)
+                    .MaxIn = sngVal(i, 2)
+                    .MinIn = sngVal(i, 3)
+                    .MaxOut = sngVal(i, 4)
+                    .MinOut = sngVal(i, 5)
+                    .BurnOut(clsAoData.enmBurnType.Percent) = sngVal(i, 6)
+                End With
+            Next
+            ShowTssl("Successful Load File Complete")
+            Return True
+        Catch ex As Exception
+            ShowTssl("Error! Func OpenFile : " & ex.Message)
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
     ''' The caller's array is changed in place and returned. An index out of range throws.
     ''' </summary>
     Private Function EditArr(ByRef arrEdit() As String, ByVal EditIndex As Integer, ByVal strEdit As String) As String()
@@ -497,7 +590,7 @@ Partial Public Class frmMain
                 strSendData = clsFunc.StrToHex(.Ai.Name, 16)
                 strSendData &= clsFunc.StrToHex(.Ai.Unit, 16)
                 strSendData &= clsFunc.BytToHex(.Ai.Point)
-                strSendData &= clsFunc.BytToHex(.Ai.Typ(clsAiData.enmTypeMode.Device))
+                strSendData &= clsFunc.BytToHex(.Ai.Type(clsAiData.enmTypeMode.Device))
                 strSendData &= "FFFF"
                 strSendData &= clsFunc.SngToHex(.Ai.MaxIn)
                 strSendData &= clsFunc.SngToHex(.Ai.MinIn)
@@ -520,7 +613,7 @@ Partial Public Class frmMain
                 strSendData = clsFunc.StrToHex(.Ao1.Name, 16)
                 strSendData &= clsFunc.StrToHex(.Ao1.Unit, 16)
                 strSendData &= clsFunc.BytToHex(.Ao1.Point)
-                strSendData &= clsFunc.BytToHex(.Ao1.Typ(clsAoData.enmTypeMode.Device))
+                strSendData &= clsFunc.BytToHex(.Ao1.Type(clsAoData.enmTypeMode.Device))
                 strSendData &= "FFFF"
                 strSendData &= clsFunc.SngToHex(.Ao1.MaxIn)
                 strSendData &= clsFunc.SngToHex(.Ao1.MinIn)
@@ -535,7 +628,7 @@ Partial Public Class frmMain
                 strSendData = clsFunc.StrToHex(.Ao2.Name, 16)
                 strSendData &= clsFunc.StrToHex(.Ao2.Unit, 16)
                 strSendData &= clsFunc.BytToHex(.Ao2.Point)
-                strSendData &= clsFunc.BytToHex(.Ao2.Typ(clsAoData.enmTypeMode.Device))
+                strSendData &= clsFunc.BytToHex(.Ao2.Type(clsAoData.enmTypeMode.Device))
                 strSendData &= "FFFF"
                 strSendData &= clsFunc.SngToHex(.Ao2.MaxIn)
                 strSendData &= clsFunc.SngToHex(.Ao2.MinIn)
@@ -547,6 +640,66 @@ Partial Public Class frmMain
             End With
             Return True
         Catch ex As Exception
+            Return False
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' Reads the module's port block and the Ai and Ao blocks (the layout SetModAll writes) into
+    ''' data. False when a read fails.
+    ''' </summary>
+    Public Function ReadModuleConfig() As Boolean
+        Try
+            Dim strRes As String = CropSendCommand("R", "009C0006", 255)
+            If strRes = "Fail" Then Return False
+            With data.PortConfig
+                .StationNo = clsFunc.HexSubByte(strRes, 0, 1)
+                .BaudRate = clsFunc.HexSubByte(strRes, 1, 1)
+                .DataBit = clsFunc.HexSubByte(strRes, 2, 1)
+                .Parity = clsFunc.HexSubByte(strRes, 3, 1)
+                .StopBit = clsFunc.HexSubByte(strRes, 4, 1)
+                .Protocol = clsFunc.HexSubByte(strRes, 5, 1)
+            End With
+
+            strRes = CropSendCommand("R", data.Ai.StartAddressStr & "0044", 255)
+            If strRes = "Fail" Then Return False
+            ' The type first, since its setter resets the channel's defaults.
+            With data.Ai
+                .Type(clsAiData.enmTypeMode.Module_) = clsFunc.HexSubByte(strRes, 33, 1)
+                .Name = clsFunc.HexSubStr(strRes, 0, 16)
+                .Unit = clsFunc.HexSubStr(strRes, 16, 16)
+                .Point = clsFunc.HexSubByte(strRes, 32, 1)
+                .MaxIn = clsFunc.HexSubSng(strRes, 36, 4)
+                .MinIn = clsFunc.HexSubSng(strRes, 40, 4)
+                .MaxScal = clsFunc.HexSubSng(strRes, 44, 4)
+                .MinScal = clsFunc.HexSubSng(strRes, 48, 4)
+                .Span = clsFunc.HexSubSng(strRes, 56, 4)
+                .Zero = clsFunc.HexSubSng(strRes, 60, 4)
+                .Bias = clsFunc.HexSubSng(strRes, 64, 4)
+            End With
+
+            For Each objAo As AnalogOutput In data.Aos
+                strRes = CropSendCommand("R", objAo.StartAddressStr & "0044", 255)
+                If strRes = "Fail" Then Return False
+                With objAo
+                    .Type(clsAoData.enmTypeMode.Module_) = clsFunc.HexSubByte(strRes, 33, 1)
+                    .Name = clsFunc.HexSubStr(strRes, 0, 16)
+                    .Unit = clsFunc.HexSubStr(strRes, 16, 16)
+                    .Point = clsFunc.HexSubByte(strRes, 32, 1)
+                    .MaxIn = clsFunc.HexSubSng(strRes, 36, 4)
+                    .MinIn = clsFunc.HexSubSng(strRes, 40, 4)
+                    .MaxOut = clsFunc.HexSubSng(strRes, 44, 4)
+                    .MinOut = clsFunc.HexSubSng(strRes, 48, 4)
+                    .BurnOut(clsAoData.enmBurnType.Single_) = clsFunc.HexSubSng(strRes, 52, 4)
+                    .Span = clsFunc.HexSubSng(strRes, 56, 4)
+                    .Zero = clsFunc.HexSubSng(strRes, 60, 4)
+                    .Bias = clsFunc.HexSubSng(strRes, 64, 4)
+                End With
+            Next
+            data.UpdatePointOld()
+            Return True
+        Catch ex As Exception
+            ShowTssl("Error! Func ReadModuleConfig : " & ex.Message)
             Return False
         End Try
     End Function
