@@ -161,7 +161,7 @@ Partial Public Class frmMain
 
                 objXmlFile.WriteEndElement() 'Common End
                 '---------------------------------------------------------------
-                With data.PortConfig
+                With port
                     objXmlFile.WriteStartElement("PortCFG")
 
                     AddXmlNode(objXmlFile, "TypCon", .TypCon)
