@@ -94,7 +94,7 @@ Public Module Harness
     Public Function PickFile(ByVal Path As String) As Action(Of Form)
         Return Sub(f)
                    For Each c As Control In f.Controls
-                       If c.GetType() Is GetType(ComboBox) AndAlso Not c.Text.Contains("*.") Then c.Text = Path
+                       If c.GetType() Is GetType(ComboBox) AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = Path
                    Next
                    For Each c As Control In f.Controls
                        If TypeOf c Is Button AndAlso (c.Text = "Save" OrElse c.Text = "Open") Then CType(c, Button).PerformClick()
