@@ -1,12 +1,19 @@
-/* Stand-in for a real serial port's modem-control lines (part of the SC22 module stand-in).
- * Mono's SerialPort.Open sets DTR/RTS with TIOCMGET/TIOCMSET/TIOCMBIS/TIOCMBIC, which a
- * pseudo-terminal refuses with ENOTTY. Loaded with LD_PRELOAD, this answers 0 for just those
- * four requests when the real call fails that way, so the port opens and carries data. */
+/* Stand-in for a real serial port's driver (part of the SC22 module stand-in), loaded with
+ * LD_PRELOAD into the program's Mono process, so that Mono's SerialPort works on the
+ * pseudo-terminals that stand in for the module's serial lines:
+ * - Mono's SerialPort.Open sets DTR/RTS with TIOCMGET/TIOCMSET/TIOCMBIS/TIOCMBIC, which a
+ *   pseudo-terminal refuses with ENOTTY: those four requests answer 0 when the real call fails so.
+ * - SerialPort.ReadExisting with nothing received reads 0 bytes, which Mono first polls for without
+ *   end, where a serial driver answers at once: a poll for input on a pseudo-terminal with nothing
+ *   received and no time limit answers "readable" at once, and the read of 0 bytes gives "". */
 #define _GNU_SOURCE
 #include <dlfcn.h>
 #include <errno.h>
+#include <poll.h>
 #include <stdarg.h>
+#include <string.h>
 #include <sys/ioctl.h>
+#include <unistd.h>
 
 int ioctl(int fd, unsigned long request, ...)
 {
@@ -28,4 +35,21 @@ int ioctl(int fd, unsigned long request, ...)
         return 0;
     }
     return rc;
+}
+
+int poll(struct pollfd *fds, nfds_t nfds, int timeout)
+{
+    static int (*real_poll)(struct pollfd *, nfds_t, int);
+    char name[64];
+    int waiting = 0;
+
+    if (!real_poll)
+        real_poll = (int (*)(struct pollfd *, nfds_t, int))dlsym(RTLD_NEXT, "poll");
+    if (nfds == 1 && timeout < 0 && fds[0].events == POLLIN &&
+        ttyname_r(fds[0].fd, name, sizeof name) == 0 && strncmp(name, "/dev/pts/", 9) == 0 &&
+        ioctl(fds[0].fd, FIONREAD, &waiting) == 0 && waiting == 0) {
+        fds[0].revents = POLLIN;
+        return 1;
+    }
+    return real_poll(fds, nfds, timeout);
 }

@@ -9,6 +9,7 @@
 Imports System.Collections.Generic
 Imports System.IO
 Imports System.Threading
+Imports System.Diagnostics
 Imports Microsoft.Win32
 
 Module Program
@@ -158,6 +159,9 @@ Module Program
 
         ' Windows lists serial ports under SERIALCOMM and USB device instances under key1.
         Dim strKey1 As String = New Global.SC22.PortConfig().UsbCfg.key1
+        Dim strUsbDir As String = Path.Combine(Environment.GetEnvironmentVariable("MONO_REGISTRY_PATH"), "LocalMachine", _
+                                               strKey1.Replace("\", "/").ToLower)
+        If Directory.Exists(strUsbDir) Then Process.Start("find", """" & strUsbDir & """ -maxdepth 1 -type l -delete").WaitForExit()
         Registry.LocalMachine.DeleteSubKeyTree("HARDWARE\DEVICEMAP\SERIALCOMM", False)
         Registry.LocalMachine.DeleteSubKeyTree(strKey1, False)
         Dim rKeyComm As RegistryKey = Registry.LocalMachine.CreateSubKey("HARDWARE\DEVICEMAP\SERIALCOMM")
@@ -176,6 +180,8 @@ Module Program
                 rKeyUsb.SetValue("PortName", strCom)
                 rKeyUsb.Flush()
                 rKeyUsb.Close()
+                ' Mono keeps key names in lower case: the device's own name stands beside it as a link.
+                Process.Start("ln", "-sfn sc22-" & opt(strName) & "0001 """ & strUsbDir & "/SC22-" & opt(strName) & "0001""").WaitForExit()
             End If
             arrPorts.Add(New Object() {IO.Path.Combine(strDir, ".sc22", strName), Unit, strName <> "rs485"})
         Next
