@@ -43,7 +43,6 @@ Partial Public Class frmMain
                 If Res = "" Then
                     MessageBox.Show("Module is not response.", "Error! - " & ProgramName, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Else
-                    Res = "534332322056332E322E3000FFFFFFFF"
                     Res = clsFunc.HexSubStr(Res, 0, 16)
 
                     ' Everything before " V" (case-insensitive) is taken as the model, and

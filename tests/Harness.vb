@@ -71,7 +71,7 @@ Public Module Harness
                  Finally
                      tmr.Dispose()
                  End Try
-                 If pending.Count > 0 Then Throw New Xunit.Sdk.XunitException(pending.Count & " dialog(s) did not open")
+                 If pending.Count > 0 Then Throw New Xunit.Sdk.XunitException(pending.Count & " dialog(s) did not open after " & String.Join(" / ", Dialogs))
              End Sub)
     End Sub
 
@@ -120,6 +120,8 @@ Public Module Harness
         OnUi(Sub()
                  If Not KeepInitial Then IO.File.Delete(IO.Path.Combine(Global.SC22.frmMain.GetAppPath(), "Initial.xml"))
                  Dialogs.Clear()
+                 ' A test that failed may have left its window open.
+                 If Global.SC22.My.MyProject.Forms.m_frmMain IsNot Nothing Then Global.SC22.My.MyProject.Forms.m_frmMain.Dispose()
                  main = Global.SC22.My.MyProject.Forms.frmMain
                  main.Show()
                  Application.DoEvents()
@@ -136,7 +138,7 @@ Public Module Harness
         OnUi(Sub()
                  Main.tspCmbPort.Text = Port
                  Main.ConnectButton.PerformClick()
-                 Assert.Equal("Disconnect", Main.ConnectButton.Text)
+                 Assert.True(Main.ConnectButton.Text = "Disconnect", Main.ToolStripStatusLabel3.Text)
              End Sub)
     End Sub
 End Module
@@ -149,9 +151,9 @@ Public Class StandIn
     Private ReadOnly Proc As Process
 
     Public Sub New(Optional ByVal Args As String = "--usb 3 --rs485 4")
-        ' Mono keeps registry keys it has read: drop them, so the stand-in's entries are read anew.
-        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree("HARDWARE\DEVICEMAP\SERIALCOMM", False)
-        Microsoft.Win32.Registry.LocalMachine.DeleteSubKeyTree(New Global.SC22.PortConfig().UsbCfg.key1, False)
+        ' Mono keeps the values of registry keys it has read, under the path as it was written:
+        ' drop the port list as the program names it, so that the stand-in's ports are read anew.
+        Microsoft.Win32.Registry.LocalMachine.DeleteSubKey("HARDWARE\\DEVICEMAP\\SERIALCOMM", False)
         Dim stubs As String = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(StandIn).Assembly.Location), "..", "..", "..", "..", "stubs"))
         Dim psi As New ProcessStartInfo("bash", stubs & "/sc22-module . " & Args)
         psi.UseShellExecute = False
