@@ -398,7 +398,7 @@ Public Class AnalogInput
 
             With frmMain
                 strData = clsFunc.BytToHex(Me.Point)
-                strData &= clsFunc.BytToHex(Me.Type(enmTypeMode.Direct))
+                strData &= clsFunc.BytToHex(Me.Type(enmTypeMode.Module_))
                 strData &= "FFFF"
                 strData &= clsFunc.SngToHex(MaxIn)
                 strData &= clsFunc.SngToHex(MinIn)
@@ -410,7 +410,7 @@ Public Class AnalogInput
                 If .CropSendCommand("W", clsFunc.UInt16ToHex(CUShort(StartAddress + 32), 4) & "0014" & strData, 255) = "Fail" Then _
                     Return False
 
-                strData &= clsFunc.SngToHex(Me.Span)
+                strData = clsFunc.SngToHex(Me.Span)
                 strData &= clsFunc.SngToHex(Me.Zero)
                 strData &= clsFunc.SngToHex(Me.Bias)
 
@@ -467,7 +467,7 @@ Public Class AnalogInput
                 If sngSpan = .Span AndAlso sngZero = .Zero AndAlso sngBias = .Bias Then Return True
                 Return False
             End If
-            If bytType = .Type(enmTypeMode.Direct) AndAlso bytPoint = .Point AndAlso _
+            If bytType = .Type(enmTypeMode.Module_) AndAlso bytPoint = .Point AndAlso _
               sngMaxIn = .MaxIn AndAlso sngMinIn = .MinIn AndAlso sngMaxScal = .MaxScal AndAlso sngMinScal = .MinScal _
               AndAlso sngSpan = .Span AndAlso sngZero = .Zero AndAlso sngBias = .Bias Then Return True
             Return False

@@ -41,6 +41,11 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cmbAo1Type_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAo1Type.SelectedIndexChanged
+        ' A picked type is set on the output (its setter resets the defaults), and the form shows them.
+        If cmbAo1Type.SelectedIndex <> -1 AndAlso data.Ao1.TypeMode <> cmbAo1Type.SelectedIndex Then
+            data.Ao1.TypeMode = cmbAo1Type.SelectedIndex
+            RefreshControl(False, False)
+        End If
         Select Case cmbAo1Type.SelectedIndex
             ' Type index 0 disables every other Ao1 field.
             Case 0 'Disable

@@ -175,6 +175,10 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cmbAo2Type_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbAo2Type.SelectedIndexChanged
+        If cmbAo2Type.SelectedIndex <> -1 AndAlso data.Ao2.TypeMode <> cmbAo2Type.SelectedIndex Then
+            data.Ao2.TypeMode = cmbAo2Type.SelectedIndex
+            RefreshControl(False, False)
+        End If
         ' Index 0 disables the Ao2 inputs. The Ao2 output text boxes are not touched here.
         Select Case cmbAo2Type.SelectedIndex
             Case 0
@@ -230,6 +234,13 @@ Partial Public Class frmMain
 #Region "Device - Ai"
 
     Private Sub cmbAiType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbAiType.SelectedIndexChanged
+        ' A header moves to the entry after it. A picked type is set on the input (its setter
+        ' resets the defaults), and the form shows them.
+        cmbAiTypeChangeSelectedIndex()
+        If cmbAiType.SelectedIndex <> -1 AndAlso data.Ai.TypeMode <> cmbAiType.SelectedIndex Then
+            data.Ai.TypeMode = cmbAiType.SelectedIndex
+            RefreshControl(False, False)
+        End If
         ' An index outside 0 to 28, such as -1 with nothing selected, leaves every enable state as
         ' it was.
         Select Case cmbAiType.SelectedIndex
