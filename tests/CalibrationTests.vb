@@ -33,7 +33,9 @@ Public Class CalibrationTests
             Dim kinds As New List(Of String)
             Dim note As Action(Of Form) = Sub(f)
                                               kinds.Add(f.GetType().Name)
-                                              f.DialogResult = If(TypeOf f Is frmAiCalibrate, DialogResult.Cancel, DialogResult.No)
+                                              ' The dialog has no control box: its Close button, which stops its 500 ms
+                                              ' reads, is the way out. Left reading, it would restart Timer1 in later waits.
+                                              If TypeOf f Is frmAiCalibrate Then Harness.Press("Close")(f) Else f.DialogResult = DialogResult.No
                                           End Sub
             ' The same config: the dialog at once.
             Harness.Answering(Sub() main.tsmiCalAi.PerformClick(), note)
