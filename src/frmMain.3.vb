@@ -7,10 +7,10 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Frames strOut for the module, writes it with a trailing CR, then polls until a reply ending
-    ''' in CR arrives or Timer1 sets timeOutFlag. strType "R" is a register read, "W" a register
-    ''' write with checksum, and any other value sends strOut raw. intStation -1 means
-    ''' port.StationNo. intTmOut -1 means the seconds in txtTMOut, 0 means do not wait, and any
-    ''' other value is milliseconds. Returns the reply payload, or "" on any error.
+    ''' in CR arrives or Timer1's interval passes with nothing received. strType "R" is a register
+    ''' read, "W" a register write with checksum, and any other value sends strOut raw. intStation
+    ''' -1 means port.StationNo. intTmOut -1 means the seconds in txtTMOut, 0 means do not wait,
+    ''' and any other value is milliseconds. Returns the reply payload, or "" on any error.
     ''' </summary>
     Public Function SendCommandCal(ByVal strType As String, ByVal strOut As String, Optional ByVal intStation As Integer = -1, Optional ByVal intTmOut As Integer = -1) As String
         Dim strBuf As String = ""
@@ -103,17 +103,21 @@ Partial Public Class frmMain
                     Timer1.Enabled = True
                 End If
 
+                ' This loop lets no messages through (the calibration forms' reads must not run
+                ' inside it), so Timer1 cannot tick here: its interval is timed by this clock.
+                Dim silence As Stopwatch = Stopwatch.StartNew()
                 Do Until timeOutFlag
                     strcheck = SerialPort1.ReadExisting()
 
                     strBuf = strBuf & strcheck
                     If strcheck = "" Then
-                        ' Setting Enabled back to True after False restarts the interval. The
-                        ' timeout therefore counts from the last chunk received, not from the
-                        ' send.
+                        ' The clock restarts on each chunk, so the timeout counts from the last
+                        ' chunk received, not from the send.
                         Timer1.Enabled = True 'Start Timer1 while no data arrives
+                        If silence.ElapsedMilliseconds >= Timer1.Interval Then timeOutFlag = True
                     Else
                         Timer1.Enabled = False 'Stop Timer1 Because Data is comein
+                        silence.Restart()
                     End If
 
                     ' The reply ends only when a chunk read ends with CR. A CR in the middle of a

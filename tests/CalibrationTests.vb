@@ -56,7 +56,7 @@ Public Class CalibrationTests
 
     <Fact>
     Public Sub AiCalibrationShowsTheValueWritesZeroSpanBiasAndSaves()
-        Using New StandIn()
+        Using standIn As New StandIn()
             Dim main As frmMain = Harness.Start()
             Harness.ConnectUsb(main)
             Dim seen As New List(Of String)
@@ -73,9 +73,15 @@ Public Class CalibrationTests
                                   main.SerialPort1.Open()
                                   cal.nudInc.Value = 0.1D
                                   seen.Add(String.Join(" ", cal.nudZero.Increment, cal.nudSpan.Increment, cal.nudBias.Increment))
+                                  ' A module that stops answering: each read times out and shows " - ".
+                                  standIn.Pause(True)
+                                  Harness.Pump(600)
+                                  seen.Add(cal.txtValue.Text & "|" & main.ToolStripStatusLabel3.Text)
+                                  standIn.Pause(False)
+                                  Harness.Pump(700)
                                   cal.btnClose.PerformClick()
                               End Sub)
-            Assert.Equal({"4 - 20mA 12.000", "12.500", "0", "0.1 0.1 0.1"}, seen)
+            Assert.Equal({"4 - 20mA 12.000", "12.500", "0", "0.1 0.1 0.1", " - |Error! SendCommand : TimeOut Error"}, seen)
             Harness.OnUi(Sub()
                              Assert.Equal("Save Setting OK", main.ToolStripStatusLabel3.Text)
                              Assert.Equal(1, main.data.Ai.Zero)

@@ -162,6 +162,11 @@ Public Class StandIn
         If Not Proc.StandardOutput.ReadLine().Contains("ready") Then Throw New Exception("stand-in did not start")
     End Sub
 
+    ''' <summary>Stops the module (it answers nothing) or lets it go on.</summary>
+    Public Sub Pause(ByVal Paused As Boolean)
+        Process.Start("pkill", If(Paused, "-STOP", "-CONT") & " -P " & Proc.Id & " -f SC22Module").WaitForExit()
+    End Sub
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Process.Start("kill", "-TERM " & Proc.Id).WaitForExit()
         Proc.WaitForExit(5000)
