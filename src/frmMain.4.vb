@@ -85,8 +85,8 @@ Partial Public Class frmMain
         Try
             MenuBar.Enabled = False
             Me.tspTool.Enabled = False
-            ReadMonitor()
-            ShowTssl("Read input success.")
+            ' A failed read leaves its own error in the status bar.
+            If ReadMonitor() Then ShowTssl("Read input success.")
         Catch ex As Exception
             ShowTssl("Error! " & ex.ToString)
         Finally

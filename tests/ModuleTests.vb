@@ -188,7 +188,11 @@ Public Class ModuleTests
             Harness.ConnectUsb(main)
             Harness.OnUi(Sub()
                              main.btnMonRead.PerformClick()
-                             Assert.Equal("7.250", main.txtAiValue.Text)
+                             Assert.Equal("7.250|Read input success.", main.txtAiValue.Text & "|" & main.ToolStripStatusLabel3.Text)
+                             ' A read that fails shows "-" and its error, not a success.
+                             main.SerialPort1.Close()
+                             main.btnMonRead.PerformClick()
+                             Assert.Equal("-|Device port not open", main.txtAiValue.Text & "|" & main.ToolStripStatusLabel3.Text)
                          End Sub)
             Harness.Finish(main)
         End Using
