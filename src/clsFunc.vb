@@ -271,7 +271,7 @@ Public Class clsFunc
         Dim intCnt As Integer
         Dim intUpp As Integer
         Dim bytVal As UInt16
-        Dim strMessage As String = vbNullChar
+        Dim strMessage As String = ""
         intUpp = strIn.Length
         ' Each pair of digits is one character code. Decoding stops at the first 00 byte, so
         ' trailing zero padding is dropped, and an odd digit count throws at the last character.
