@@ -309,7 +309,7 @@ Partial Public Class frmMain
         ' add to zero modulo 256. Example: "0102" sums to 3, the 32-bit binary of -3 ends in
         ' 11111101, giving "FD".
         intData = (Not intSum) + 1
-        res = Convert.ToString(intData, 2)
+        res = Convert.ToString(intData, 2).PadLeft(8, "0"c)
         intData = Convert.ToByte(res.Substring(res.Length - 8), 2)
         ' Hex drops leading zeros, so padding keeps the result two characters, e.g. "0F".
         Return Convert.ToString(Hex(intData)).PadLeft(2, "0")
