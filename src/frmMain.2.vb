@@ -419,6 +419,9 @@ Partial Public Class frmMain
                 If timeOutFlag = True AndAlso intTmOut <> 0 Then
                     Err.Raise(5000, , "TimeOut Error")
                     ToolStripStatusLabel3.Text += "Receive(Time Out or Not Response) "
+                ElseIf intTmOut = 0 Then
+                    ' Nothing was read without a wait, so there is no reply to check.
+                    strTmp = ""
                 Else
                     ' Drops the trailing CR.
                     strIn = strIn.Substring(0, (strIn.Length - 1))

@@ -135,6 +135,8 @@ Partial Public Class frmMain
                     ToolStripStatusLabel3.Text &= "Receive(Time Out or Not Response) "
                     Return strcheck
                 End If
+                ' Nor is there a reply to check: nothing was read, so the call returns "".
+                If intTmOut = 0 Then Return ""
 
                 ' Drops the trailing CR.
                 strBuf = strBuf.Substring(0, strBuf.Length - 1)
