@@ -476,7 +476,8 @@ Partial Public Class frmMain
                 End If
             End If
 
-        Catch
+        Catch ex As Exception
+            Windows.Forms.MessageBox.Show(ex.Message, "Error! - " & ProgramName, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
         End Try
         ' This is reached only when the module was not accepted or an error occurred.
         ClosePort()
