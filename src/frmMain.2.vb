@@ -123,6 +123,7 @@ Partial Public Class frmMain
                     result = "Abort by User"
                 End If
                 frmSelectUSB1.Close()
+                frmSelectUSB1.Dispose()
             Else
                 Dim rKeyUsb As RegistryKey
                 ' Collection is 1-based, so this is the only match.

@@ -11,6 +11,7 @@ Partial Public Class frmMain
         Dim q As New frmQuestion
 
         ans = q.ShowDialog
+        q.Dispose()
         ' Cancel returns before the cursor and panel change, so there is nothing to restore.
         If ans = Windows.Forms.DialogResult.Cancel Then Exit Sub
         Cursor = Cursors.WaitCursor

@@ -196,6 +196,7 @@ zExit:
         With data.Ai
             RefreshDisplay(True)
         End With
+        frmCalAi.Dispose()
     End Sub
 
     ''' <summary>
@@ -224,6 +225,7 @@ zExit:
         With data.Ao1
             RefreshDisplay(True)
         End With
+        frmCalAo.Dispose()
     End Sub
 
     Private Sub tsmiCalAo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiCalAo2.Click
@@ -249,5 +251,6 @@ zExit:
         With data.Ao2
             RefreshDisplay(True)
         End With
+        frmCalAo.Dispose()
     End Sub
 End Class
