@@ -132,6 +132,8 @@ Partial Public Class frmMain
                 port2 = rKeyUsb.GetValue("PortName").ToString
                 result = port2
             End If
+            rKey1.Close()
+            rKey2.Close()
             Return result
         Catch ex As Exception
             ShowTssl("Error can't scan CommPort : " & ex.Message)
@@ -162,6 +164,7 @@ Partial Public Class frmMain
                     Exit For
                 End If
             Next
+            rKey1.Close()
             Return result
         Catch ex As Exception
             ShowTssl("Error! Func ComparePort : " & ex.Message)
@@ -226,6 +229,7 @@ Partial Public Class frmMain
                 tspCmbPort.Items.Add(rKey2.GetValue(subKey2).ToString)
             End If
         Next
+        rKey2.Close()
         If Not tspCmbPort.Items.Count = 0 Then tspCmbPort.SelectedIndex = 0
     End Sub
 

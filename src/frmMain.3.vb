@@ -563,6 +563,7 @@ Partial Public Class frmMain
             For Each strCheck As String In coll
                 frmConnect1.cmbComm.Items.Add(objReg.GetValue(strCheck).ToString.Substring(3))
             Next
+            objReg.Close()
         Catch ex As Exception
             ShowTssl("Error! Sub showCmbComm : " & ex.Message)
         End Try
