@@ -34,7 +34,7 @@ Public Class CalibrationTests
             Dim note As Action(Of Form) = Sub(f)
                                               kinds.Add(f.GetType().Name)
                                               ' The dialog has no control box: its Close button, which stops its 500 ms
-                                              ' reads, is the way out. Left reading, it would restart Timer1 in later waits.
+                                              ' reads, is the way out.
                                               If TypeOf f Is frmAiCalibrate Then Harness.Press("Close")(f) Else f.DialogResult = DialogResult.No
                                           End Sub
             ' The same config: the dialog at once.
