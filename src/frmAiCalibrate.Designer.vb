@@ -30,7 +30,7 @@ Partial Class frmAiCalibrate
         Me.btnClose = New System.Windows.Forms.Button
         Me.ToolStripStatusLabel2 = New System.Windows.Forms.StatusStrip
         Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel
-        Me._clearTimer2 = New System.Windows.Forms.Timer(Me.components)
+        Me.tmrClr = New System.Windows.Forms.Timer(Me.components)
         Me.txtValue = New System.Windows.Forms.TextBox
         Me.lblValue = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
@@ -145,9 +145,9 @@ Partial Class frmAiCalibrate
         Me.ToolStripStatusLabel3.Text = "TSSL3"
         Me.ToolStripStatusLabel3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
-        '_clearTimer2
+        'tmrClr
         '
-        Me._clearTimer2.Interval = 2000
+        Me.tmrClr.Interval = 2000
         '
         'txtValue
         '
@@ -273,7 +273,7 @@ Partial Class frmAiCalibrate
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _clearTimer2 As System.Windows.Forms.Timer
+    Friend WithEvents tmrClr As System.Windows.Forms.Timer
     Friend WithEvents txtValue As System.Windows.Forms.TextBox
     Friend WithEvents lblValue As System.Windows.Forms.Label
     Friend WithEvents Label1 As System.Windows.Forms.Label

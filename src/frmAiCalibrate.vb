@@ -145,13 +145,13 @@ Public Class frmAiCalibrate
     ''' Each message restarts the 2-second clear timer, so the newest text stays its full time.
     ''' </summary>
     Public Sub ShowTssl(ByVal strDisplay As String)
-        _clearTimer2.Enabled = False
+        tmrClr.Enabled = False
         ToolStripStatusLabel3.Text = strDisplay
-        _clearTimer2.Enabled = True
+        tmrClr.Enabled = True
     End Sub
-    Private Sub tmrClr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _clearTimer2.Tick
+    Private Sub tmrClr_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrClr.Tick
         ToolStripStatusLabel3.Text = ""
-        _clearTimer2.Enabled = False
+        tmrClr.Enabled = False
     End Sub
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
