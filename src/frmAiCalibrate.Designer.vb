@@ -28,7 +28,7 @@ Partial Class frmAiCalibrate
         Me.nudSpan = New System.Windows.Forms.NumericUpDown
         Me.Label54 = New System.Windows.Forms.Label
         Me.btnClose = New System.Windows.Forms.Button
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.StatusStrip
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel
         Me.tmrClr = New System.Windows.Forms.Timer(Me.components)
         Me.txtValue = New System.Windows.Forms.TextBox
@@ -43,7 +43,7 @@ Partial Class frmAiCalibrate
         CType(Me.nudBias, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudZero, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudSpan, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.ToolStripStatusLabel2.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         CType(Me.nudInc, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
@@ -126,16 +126,16 @@ Partial Class frmAiCalibrate
         Me.btnClose.Text = "Close"
         Me.btnClose.UseVisualStyleBackColor = True
         '
-        'ToolStripStatusLabel2
+        'StatusStrip1
         '
-        Me.ToolStripStatusLabel2.AutoSize = False
-        Me.ToolStripStatusLabel2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3})
-        Me.ToolStripStatusLabel2.Location = New System.Drawing.Point(0, 215)
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(363, 22)
-        Me.ToolStripStatusLabel2.TabIndex = 225
-        Me.ToolStripStatusLabel2.Text = "StatusStrip1"
-        Me.ToolStripStatusLabel2.Visible = False
+        Me.StatusStrip1.AutoSize = False
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 215)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(363, 22)
+        Me.StatusStrip1.TabIndex = 225
+        Me.StatusStrip1.Text = "StatusStrip1"
+        Me.StatusStrip1.Visible = False
         '
         'ToolStripStatusLabel3
         '
@@ -241,7 +241,7 @@ Partial Class frmAiCalibrate
         Me.Controls.Add(Me.lblType)
         Me.Controls.Add(Me.txtValue)
         Me.Controls.Add(Me.lblValue)
-        Me.Controls.Add(Me.ToolStripStatusLabel2)
+        Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.gpbAiCompsate)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
@@ -254,8 +254,8 @@ Partial Class frmAiCalibrate
         CType(Me.nudBias, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudZero, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudSpan, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.ToolStripStatusLabel2.ResumeLayout(False)
-        Me.ToolStripStatusLabel2.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()
         CType(Me.nudInc, System.ComponentModel.ISupportInitialize).EndInit()
@@ -271,7 +271,7 @@ Partial Class frmAiCalibrate
     Friend WithEvents nudSpan As System.Windows.Forms.NumericUpDown
     Friend WithEvents Label54 As System.Windows.Forms.Label
     Friend WithEvents btnClose As System.Windows.Forms.Button
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents tmrClr As System.Windows.Forms.Timer
     Friend WithEvents txtValue As System.Windows.Forms.TextBox

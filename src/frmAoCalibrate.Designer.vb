@@ -25,7 +25,7 @@ Partial Class frmAoCalibrate
         Me.nudZero = New System.Windows.Forms.NumericUpDown
         Me.nudSpan = New System.Windows.Forms.NumericUpDown
         Me.tmrClr = New System.Windows.Forms.Timer(Me.components)
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.StatusStrip
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel
         Me.txtValue = New System.Windows.Forms.TextBox
         Me.lblValue = New System.Windows.Forms.Label
@@ -42,7 +42,7 @@ Partial Class frmAoCalibrate
         CType(Me.nudBias, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudZero, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.nudSpan, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.ToolStripStatusLabel2.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
         Me.GroupBox1.SuspendLayout()
         Me.GroupBox2.SuspendLayout()
         CType(Me.nudInc, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -89,16 +89,16 @@ Partial Class frmAoCalibrate
         '
         Me.tmrClr.Interval = 2000
         '
-        'ToolStripStatusLabel2
+        'StatusStrip1
         '
-        Me.ToolStripStatusLabel2.AutoSize = False
-        Me.ToolStripStatusLabel2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3})
-        Me.ToolStripStatusLabel2.Location = New System.Drawing.Point(0, 215)
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(363, 22)
-        Me.ToolStripStatusLabel2.TabIndex = 232
-        Me.ToolStripStatusLabel2.Text = "StatusStrip1"
-        Me.ToolStripStatusLabel2.Visible = False
+        Me.StatusStrip1.AutoSize = False
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 215)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(363, 22)
+        Me.StatusStrip1.TabIndex = 232
+        Me.StatusStrip1.Text = "StatusStrip1"
+        Me.StatusStrip1.Visible = False
         '
         'ToolStripStatusLabel3
         '
@@ -243,7 +243,7 @@ Partial Class frmAoCalibrate
         Me.Controls.Add(Me.txtValue)
         Me.Controls.Add(Me.lblValue)
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.ToolStripStatusLabel2)
+        Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.btnClose)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Name = "frmAoCalibrate"
@@ -253,8 +253,8 @@ Partial Class frmAoCalibrate
         CType(Me.nudBias, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudZero, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.nudSpan, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.ToolStripStatusLabel2.ResumeLayout(False)
-        Me.ToolStripStatusLabel2.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()
         Me.GroupBox2.ResumeLayout(False)
@@ -269,7 +269,7 @@ Partial Class frmAoCalibrate
     Friend WithEvents nudZero As System.Windows.Forms.NumericUpDown
     Friend WithEvents nudSpan As System.Windows.Forms.NumericUpDown
     Friend WithEvents tmrClr As System.Windows.Forms.Timer
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents txtValue As System.Windows.Forms.TextBox
     Friend WithEvents lblValue As System.Windows.Forms.Label

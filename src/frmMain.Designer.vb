@@ -169,7 +169,7 @@ Partial Class frmMain
         Me.btnSend = New System.Windows.Forms.Button
         Me.txtSend = New System.Windows.Forms.TextBox
         Me.txtRead = New System.Windows.Forms.TextBox
-        Me.ToolStripStatusLabel2 = New System.Windows.Forms.StatusStrip
+        Me.StatusStrip1 = New System.Windows.Forms.StatusStrip
         Me.ToolStripStatusLabel3 = New System.Windows.Forms.ToolStripStatusLabel
         Me.TransferProgress = New System.Windows.Forms.ToolStripProgressBar
         Me.MenuBar = New System.Windows.Forms.MenuStrip
@@ -222,7 +222,7 @@ Partial Class frmMain
         Me.Panel3.SuspendLayout()
         Me.Panel2.SuspendLayout()
         Me.tpgDebug.SuspendLayout()
-        Me.ToolStripStatusLabel2.SuspendLayout()
+        Me.StatusStrip1.SuspendLayout()
         Me.MenuBar.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -254,7 +254,7 @@ Partial Class frmMain
         '
         Me.PnlBase.Controls.Add(Me.tspTool)
         Me.PnlBase.Controls.Add(Me.tabMain)
-        Me.PnlBase.Controls.Add(Me.ToolStripStatusLabel2)
+        Me.PnlBase.Controls.Add(Me.StatusStrip1)
         Me.PnlBase.Controls.Add(Me.MenuBar)
         Me.PnlBase.Controls.Add(Me.pnlHide)
         Me.PnlBase.Dock = System.Windows.Forms.DockStyle.Fill
@@ -1870,16 +1870,16 @@ Partial Class frmMain
         Me.txtRead.Size = New System.Drawing.Size(548, 308)
         Me.txtRead.TabIndex = 0
         '
-        'ToolStripStatusLabel2
+        'StatusStrip1
         '
-        Me.ToolStripStatusLabel2.AutoSize = False
-        Me.ToolStripStatusLabel2.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3, Me.TransferProgress})
-        Me.ToolStripStatusLabel2.Location = New System.Drawing.Point(0, 426)
-        Me.ToolStripStatusLabel2.Name = "ToolStripStatusLabel2"
-        Me.ToolStripStatusLabel2.Size = New System.Drawing.Size(592, 22)
-        Me.ToolStripStatusLabel2.SizingGrip = False
-        Me.ToolStripStatusLabel2.TabIndex = 68
-        Me.ToolStripStatusLabel2.Text = "StatusStrip1"
+        Me.StatusStrip1.AutoSize = False
+        Me.StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel3, Me.TransferProgress})
+        Me.StatusStrip1.Location = New System.Drawing.Point(0, 426)
+        Me.StatusStrip1.Name = "StatusStrip1"
+        Me.StatusStrip1.Size = New System.Drawing.Size(592, 22)
+        Me.StatusStrip1.SizingGrip = False
+        Me.StatusStrip1.TabIndex = 68
+        Me.StatusStrip1.Text = "StatusStrip1"
         '
         'ToolStripStatusLabel3
         '
@@ -2106,8 +2106,8 @@ Partial Class frmMain
         Me.Panel2.PerformLayout()
         Me.tpgDebug.ResumeLayout(False)
         Me.tpgDebug.PerformLayout()
-        Me.ToolStripStatusLabel2.ResumeLayout(False)
-        Me.ToolStripStatusLabel2.PerformLayout()
+        Me.StatusStrip1.ResumeLayout(False)
+        Me.StatusStrip1.PerformLayout()
         Me.MenuBar.ResumeLayout(False)
         Me.MenuBar.PerformLayout()
         Me.ResumeLayout(False)

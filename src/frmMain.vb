@@ -20,10 +20,7 @@ Partial Public Class frmMain
     Friend WithEvents btnSend As System.Windows.Forms.Button
     Friend WithEvents txtSend As System.Windows.Forms.TextBox
     Friend WithEvents txtRead As System.Windows.Forms.TextBox
-    ''' <summary>
-    ''' Despite its name, this field is typed as a StatusStrip, not a ToolStripStatusLabel.
-    ''' </summary>
-    Friend WithEvents ToolStripStatusLabel2 As System.Windows.Forms.StatusStrip
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripStatusLabel3 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents TransferProgress As System.Windows.Forms.ToolStripProgressBar
     Friend WithEvents MenuBar As System.Windows.Forms.MenuStrip
