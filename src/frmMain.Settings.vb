@@ -19,7 +19,7 @@ Partial Public Class frmMain
         Dim strCR As String = ""
         If SerialPort1.IsOpen Then
 
-            strCR = Chr(13)
+            strCR = vbCr
             If frmConnect1.cmbTypCon.SelectedIndex = 0 Then
                 If strType = "R" Then
                     strOut = "#FFRREG" & strOut
@@ -131,7 +131,7 @@ Partial Public Class frmMain
                 If timeOutFlag AndAlso intTmOut <> 0 Then
                     ' Err.Raise throws here, so the general Catch below shows the message and the
                     ' function returns "".
-                    Err.Raise(5000 + 0, , "TimeOut Error")
+                    Err.Raise(5000, , "TimeOut Error")
                     ToolStripStatusLabel3.Text &= "Receive(Time Out or Not Response) "
                     Return strcheck
                 End If
@@ -147,12 +147,12 @@ Partial Public Class frmMain
                         ' followed by two checksum characters, so "REG>1234AB" gives "1234".
                         If strBuf.IndexOf("REG>", 0) = -1 Then
                             ToolStripStatusLabel3.Text &= "Receive(Data Incorrect) "
-                            Err.Raise(5000 + 1, , "Data Incorrect")
+                            Err.Raise(5001, , "Data Incorrect")
                         Else
                             strcheck = strBuf.Substring(strBuf.IndexOf(">", 0) + 1)
                             If Not TestCheckSum(strcheck) Then
                                 ToolStripStatusLabel3.Text &= "Receive(CheckSum Incorrect) "
-                                Err.Raise(5000 + 2, , "Check Sum Fail")
+                                Err.Raise(5002, , "Check Sum Fail")
                             Else
                                 strcheck = strcheck.Substring(0, strcheck.Length - 2) 'Strip Check Sum
                             End If
@@ -162,7 +162,7 @@ Partial Public Class frmMain
                     ' A write counts as accepted only if the reply contains "REG>OK".
                     If strBuf.IndexOf("REG>OK", 0) = -1 Then
                         ToolStripStatusLabel3.Text &= "Send(Data Incorrect) "
-                        Err.Raise(5000 + 1, , "Data Incorrect")
+                        Err.Raise(5001, , "Data Incorrect")
                     End If
                     strcheck = strBuf.Substring(strBuf.IndexOf(">", 0) + 1)
                 Else
