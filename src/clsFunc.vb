@@ -603,7 +603,7 @@ Public Class clsFunc
         intInput = ((Not intSum) + 1)
         Dim strBinary As String = Convert.ToString(intInput, 2).PadLeft(8, "0"c)
         intInput = Convert.ToByte(strBinary.Substring(strBinary.Length - 8), 2)
-        Return Convert.ToString(Hex(intInput)).PadLeft(2, "0"c)
+        Return Hex(intInput).PadLeft(2, "0"c)
 
     End Function
 #End Region

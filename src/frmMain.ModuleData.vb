@@ -539,9 +539,9 @@ Partial Public Class frmMain
         If strMode = "R" Then
             For TmCnt = 1 To InCnt
                 If TmCnt = InCnt And InRemain <> 0 Then
-                    strResult = SendCommand(strMode, Hex(SaStart + intCrop * (TmCnt - 1)).ToString.PadLeft(4, "0") & Hex(InRemain).ToString.PadLeft(4, "0"), -1, -1)
+                    strResult = SendCommand(strMode, Hex(SaStart + intCrop * (TmCnt - 1)).PadLeft(4, "0") & Hex(InRemain).PadLeft(4, "0"), -1, -1)
                 Else
-                    strResult = SendCommand(strMode, Hex(SaStart + intCrop * (TmCnt - 1)).ToString.PadLeft(4, "0") & Hex(intCrop).ToString.PadLeft(4, "0"), -1, -1)
+                    strResult = SendCommand(strMode, Hex(SaStart + intCrop * (TmCnt - 1)).PadLeft(4, "0") & Hex(intCrop).PadLeft(4, "0"), -1, -1)
                 End If
                 ' Read chunks are joined in address order, and any empty reply aborts the whole
                 ' read with "Fail".
@@ -554,10 +554,10 @@ Partial Public Class frmMain
                     ' A payload shorter than count × 2 hex chars makes Substring throw
                     ' ArgumentOutOfRangeException. Nothing is caught here, so the caller's handler
                     ' sees it.
-                    strSendCommand = Hex(SaStart + intCrop * (TmCnt - 1)).ToString.PadLeft(4, "0") & Hex(InRemain).ToString.PadLeft(4, "0") & strSendData.Substring(((TmCnt - 1) * intCrop * 2), (InRemain * 2))
+                    strSendCommand = Hex(SaStart + intCrop * (TmCnt - 1)).PadLeft(4, "0") & Hex(InRemain).PadLeft(4, "0") & strSendData.Substring(((TmCnt - 1) * intCrop * 2), (InRemain * 2))
                     strResult = SendCommand(strMode, strSendCommand, -1, -1)
                 Else
-                    strSendCommand = Hex(SaStart + intCrop * (TmCnt - 1)).ToString.PadLeft(4, "0") & Hex(intCrop).ToString.PadLeft(4, "0") & strSendData.Substring(((TmCnt - 1) * intCrop * 2), (intCrop * 2))
+                    strSendCommand = Hex(SaStart + intCrop * (TmCnt - 1)).PadLeft(4, "0") & Hex(intCrop).PadLeft(4, "0") & strSendData.Substring(((TmCnt - 1) * intCrop * 2), (intCrop * 2))
                     strResult = SendCommand(strMode, strSendCommand, -1, -1)
                 End If
                 ' Write returns "OK" only if every chunk answered "OK". Chunks sent before a

@@ -317,7 +317,7 @@ Partial Public Class frmMain
         res = Convert.ToString(intData, 2).PadLeft(8, "0"c)
         intData = Convert.ToByte(res.Substring(res.Length - 8), 2)
         ' Hex drops leading zeros, so padding keeps the result two characters, e.g. "0F".
-        Return Convert.ToString(Hex(intData)).PadLeft(2, "0")
+        Return Hex(intData).PadLeft(2, "0")
     End Function
 
     Public Function SendCommand(ByVal strType As String, ByVal strOut As String, Optional ByVal intStation As Integer = -1, Optional ByVal intTmOut As Integer = -1) As String
@@ -346,26 +346,26 @@ Partial Public Class frmMain
             ElseIf frmConnect1.cmbTypCon.SelectedIndex = 1 Then
                 If intStation <> -1 Then
                     If strType = "R" Then
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0") & "RREG" & strOut
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0") & "RREG" & strOut
                     ElseIf strType = "W" Then
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0") & "WREG" & strOut & clsFunc.CheckSum(strOut)
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0") & "WREG" & strOut & clsFunc.CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0") & strOut & clsFunc.CheckSum(strOut.Substring(4))
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0") & strOut & clsFunc.CheckSum(strOut.Substring(4))
                         Else
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0") & strOut
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0") & strOut
                         End If
                     End If
                 Else
                     If strType = "R" Then
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0") & "RREG" & strOut
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0") & "RREG" & strOut
                     ElseIf strType = "W" Then
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0") & "WREG" & strOut & clsFunc.CheckSum(strOut)
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0") & "WREG" & strOut & clsFunc.CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0") & strOut & clsFunc.CheckSum(strOut.Substring(4))
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0") & strOut & clsFunc.CheckSum(strOut.Substring(4))
                         Else
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0") & strOut
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0") & strOut
                         End If
                     End If
                 End If

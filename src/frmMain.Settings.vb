@@ -42,27 +42,27 @@ Partial Public Class frmMain
                         ' The station goes out as hex, padded to two digits: 10 gives "0A", so the
                         ' frame starts "#0ARREG". PadLeft never truncates, so an intStation above
                         ' 255 gives three or more digits.
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & "RREG" & strOut
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "RREG" & strOut
                     ElseIf strType = "W" Then
-                        strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & "WREG" & strOut & CheckSum(strOut)
+                        strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & "WREG" & strOut & CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & strOut & CheckSum(strOut.Substring(4))
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & strOut & CheckSum(strOut.Substring(4))
                         Else
-                            strOut = "#" & Hex(intStation).ToString.PadLeft(2, "0"c) & strOut
+                            strOut = "#" & Hex(intStation).PadLeft(2, "0"c) & strOut
                         End If
                     End If
                 Else
 
                     If strType = "R" Then
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & "RREG" & strOut
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & "RREG" & strOut
                     ElseIf strType = "W" Then
-                        strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & "WREG" & strOut & CheckSum(strOut)
+                        strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & "WREG" & strOut & CheckSum(strOut)
                     Else
                         If strOut.Substring(0, 1) = "W" Then
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & strOut & CheckSum(strOut.Substring(4))
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & strOut & CheckSum(strOut.Substring(4))
                         Else
-                            strOut = "#" & Hex(port.StationNo).ToString.PadLeft(2, "0"c) & strOut
+                            strOut = "#" & Hex(port.StationNo).PadLeft(2, "0"c) & strOut
                         End If
                     End If
                 End If
