@@ -404,7 +404,6 @@ Public Class AnalogOutput
             Dim strReturn As String = ""
 
 
-            Dim frm As frmMain = frmMain
             strData = BytToHex(Point)
             strData += BytToHex(Type(enmTypeMode.Module_))
             ' Two filler bytes so the singles start at byte 36, the same offset IsSameAo reads
@@ -425,14 +424,13 @@ Public Class AnalogOutput
             ' Block written from StartAddress + &H20 (32), length &H24 = 36 bytes: Point 1, Type
             ' 1, filler 2, then eight singles of 4 bytes each. With the default &H400 the write
             ' starts at &H420.
-            strReturn = frm.CropSendCommand("W", UInt16ToHex(CType(StartAddress + &H20, UInt16), 4) + "0024" _
+            strReturn = frmMain.CropSendCommand("W", UInt16ToHex(CType(StartAddress + &H20, UInt16), 4) + "0024" _
                     + strData, &HFF)
 
             ' Only the literal reply "Fail" counts as a failed write. Any exception also returns
             ' False.
             If strReturn = "Fail" Then Return False
 
-            frm = Nothing
             Return True
         Catch ex As Exception
             Return False

@@ -8,8 +8,7 @@ Option Strict On
 Public Class DataConfig
 
     Sub CloneDataAi(ByRef SouceAi As clsAiData)
-        Dim refAi As AnalogInput = AiModule
-        refAi.CloneDataAi(SouceAi)
+        AiModule.CloneDataAi(SouceAi)
     End Sub
 
     Sub CloneDataAos(ByVal ParamArray SouceAos() As Object)
@@ -28,17 +27,11 @@ Public Class DataConfig
     ''' </summary>
     Sub CloneDataConfig(ByVal DataConf As DataConfig)
         'Clone Data ของ DataConfig ออกไป
-        Dim srcData As DataConfig = DataConf
-        Dim refAi As AnalogInput = AiModule
-        Dim refAoX As AnalogOutput
-        refAi.CloneDataAi(srcData.m_AiData)
-        refAoX = AoModule1
-        refAoX.CloneDataAo(srcData.m_Ao1Data)
-        refAoX = AoModule2
-        refAoX.CloneDataAo(srcData.m_Ao2Data)
+        AiModule.CloneDataAi(DataConf.m_AiData)
+        AoModule1.CloneDataAo(DataConf.m_Ao1Data)
+        AoModule2.CloneDataAo(DataConf.m_Ao2Data)
         'Clone PortConfig
-        m_PortConfig = srcData.m_PortConfig
-        srcData = Nothing
+        m_PortConfig = DataConf.m_PortConfig
     End Sub
 
     Sub UpdatePointOld()

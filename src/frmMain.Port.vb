@@ -115,7 +115,7 @@ Partial Public Class frmMain
             Next
             If frmSelectUSB1.colUsbAvailable.Count = 0 Then Return "Module can't available"
 
-            Dim port2, result As String
+            Dim result As String
             If frmSelectUSB1.colUsbAvailable.Count > 1 Then
                 If frmSelectUSB1.ShowDialog() = Windows.Forms.DialogResult.OK Then
                     result = frmSelectUSB1.portName
@@ -129,8 +129,7 @@ Partial Public Class frmMain
                 ' Collection is 1-based, so this is the only match.
                 rKeyUsb = rKey1.OpenSubKey(frmSelectUSB1.colUsbAvailable.Item(1))
                 rKeyUsb = rKeyUsb.OpenSubKey("Device Parameters")
-                port2 = rKeyUsb.GetValue("PortName").ToString
-                result = port2
+                result = rKeyUsb.GetValue("PortName").ToString
             End If
             rKey1.Close()
             rKey2.Close()
