@@ -220,10 +220,10 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Closes SerialPort1 if it is open, then reopens it using the port number and timeout from
-    ''' frmConnect1 and the remaining settings from portDapaSp. Returns False and shows the message
+    ''' frmConnect1 and the remaining settings from portData. Returns False and shows the message
     ''' on any failure.
     ''' </summary>
-    Public Function OpenPortToScanComm(ByVal intBaudRate As Integer, ByVal portDapaSp As PortConfig) As Boolean
+    Public Function OpenPortToScanComm(ByVal intBaudRate As Integer, ByVal portData As PortConfig) As Boolean
 
         Try
 
@@ -234,22 +234,22 @@ Partial Public Class frmMain
             End Try
 
 
-            portDapaSp.Comm = Byte.Parse(frmConnect1.cmbComm.Text)
+            portData.Comm = Byte.Parse(frmConnect1.cmbComm.Text)
 
-            SerialPort1.PortName = "COM" & portDapaSp.Comm.ToString
-            portDapaSp.TMOut = frmConnect1.txtTMOut.Text
+            SerialPort1.PortName = "COM" & portData.Comm.ToString
+            portData.TMOut = frmConnect1.txtTMOut.Text
             ' TMOut is in seconds and the interval in milliseconds, and the value must fit a
             ' UInt16. 2.5 gives 2500; anything above 65.535 s overflows, and the open fails.
-            Timer1.Interval = Convert.ToUInt16(Convert.ToInt32(portDapaSp.TMOut * 1000))
+            Timer1.Interval = Convert.ToUInt16(Convert.ToInt32(portData.TMOut * 1000))
 
             SerialPort1.BaudRate = intBaudRate
             ' DataBit is an index into cmbDataBit, whose items hold the actual bit count.
-            SerialPort1.DataBits = frmConnect1.cmbDataBit.Items(portDapaSp.DataBit)
+            SerialPort1.DataBits = frmConnect1.cmbDataBit.Items(portData.DataBit)
             ' The parity index is used directly as the Parity enum value: None=0, Odd=1, Even=2,
             ' Mark=3, Space=4.
-            SerialPort1.Parity = portDapaSp.Parity
+            SerialPort1.Parity = portData.Parity
             ' StopBits has None at 0, so index 0 maps to One, 1 to Two and 2 to OnePointFive.
-            SerialPort1.StopBits = portDapaSp.StopBit + 1
+            SerialPort1.StopBits = portData.StopBit + 1
             SerialPort1.Handshake = Handshake.None
             SerialPort1.RtsEnable = True
 
