@@ -114,8 +114,7 @@ Partial Public Class frmMain
     Friend WithEvents tsmiCalAo2 As System.Windows.Forms.ToolStripMenuItem
 
     ''' <summary>
-    ''' Class-level Dim fields are Private. Until code sets them, timeOutFlag starts as False and
-    ''' intTmrDispDelayNow starts at 0.
+    ''' Class-level Dim fields are Private. Until code sets it, timeOutFlag starts as False.
     ''' </summary>
     Dim timeOutFlag As Boolean
     Dim EventClr As EventButton
